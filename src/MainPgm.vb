@@ -123,7 +123,7 @@ Module MainPgm
 	Public Sub Get_Executable_Name()
 		Dim tmpStr As String
 		Dim Cnt, RetVal, lphKey As Integer
-		Dim lpSubKey As String
+		Dim lpSubKey As String = ""
 		Dim strbuff As String
 		Dim charbuff As Microsoft.VisualBasic.Compatibility.VB6.FixedLengthString
 		Dim Pos As Short
@@ -144,7 +144,7 @@ Module MainPgm
 					If (RetVal <> 0) Then
 						ExecName = ""
 					Else
-						' lpSubKey is never assigned, so the query reads the default value of the
+						' lpSubKey is empty, so the query reads the default value of the
 						' App Paths key itself into the 100-character buffer.
 						RetVal = RegQueryValue(lphKey, lpSubKey, strbuff, Cnt)
 						' Keeps everything up to the first dot plus three more characters. For

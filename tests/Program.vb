@@ -1,10 +1,46 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
-''' Runs the program's forms as the program does, on a thread of their own, and closes each
-''' message box that they show, counting them, so that no test waits on one.
+''' Lays out the machine that a test runs on, and runs the program's forms as the program does, on
+''' a thread of their own, closing each message box that they show, counted, so that no test waits
+''' on one.
 ''' </summary>
 Friend Module Program
 
     Public MessageBoxes As Integer
+
+    ' The working folder stands in for drive C; Mono's registry store below it is read by
+    ' Microsoft.Win32.Registry and by the advapi32 stand-in alike.
+    Private ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), "AutoCaseTests")
+    Private ReadOnly LocalMachine As String = IO.Path.Combine(Root, "registry", "LocalMachine")
+
+    Sub New()
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.Combine(Root, "registry"))
+    End Sub
+
+    ''' <summary>A new machine, with AutoCAD's version key named with its real case where given.</summary>
+    Public Sub NewMachine(ByVal version As String)
+        IO.Directory.SetCurrentDirectory(IO.Path.GetTempPath())
+        If IO.Directory.Exists(Root) Then IO.Directory.Delete(Root, True)
+        IO.Directory.CreateDirectory(Root)
+        IO.Directory.SetCurrentDirectory(Root)
+        If version IsNot Nothing Then IO.Directory.CreateDirectory(IO.Path.Combine(LocalMachine, "software", "autodesk", "autocad", version))
+    End Sub
+
+    ''' <summary>Sets App Paths\acad.exe's default value.</summary>
+    Public Sub SetAppPath(ByVal executable As String)
+        Dim key As String = IO.Path.Combine(LocalMachine, "software", "microsoft", "windows", "currentversion", "app paths", "acad.exe")
+        IO.Directory.CreateDirectory(key)
+        IO.File.WriteAllText(IO.Path.Combine(key, "values.xml"), "<values><value name="""" type=""string"">" & Security.SecurityElement.Escape(executable) & "</value></values>")
+    End Sub
+
+    ''' <summary>Makes a file below the machine's working folder and returns its full path.</summary>
+    Public Function NewFile(ByVal ParamArray path() As String) As String
+        Dim file As String = IO.Path.Combine(Root, IO.Path.Combine(path))
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
+        IO.File.WriteAllText(file, "")
+        Return file
+    End Function
 
     Public Sub OnUiThread(ByVal body As Action)
         Dim failure As Exception = Nothing
@@ -34,17 +70,24 @@ Friend Module Program
         Next
     End Sub
 
-    ''' <summary>Starts the program as its start does and hands the shown window to look.</summary>
+    ''' <summary>
+    ''' Starts the program as its start does, hands the shown window to look, then closes it.
+    ''' </summary>
     Public Sub Start(ByVal look As Action(Of Instlfrm))
+        Dim failure As Exception = Nothing
         OnUiThread(Sub()
-                       Dim looked As New Timer With {.Interval = 500}
-                       AddHandler looked.Tick, Sub()
-                                                   looked.Stop()
-                                                   look(Global.AutoCase.My.MyProject.Forms.Instlfrm)
-                                               End Sub
-                       looked.Start()
+                       Dim window As Instlfrm = Global.AutoCase.My.MyProject.Forms.Instlfrm
+                       AddHandler window.Shown, Sub() window.BeginInvoke(New Action(Sub()
+                                                                                        Try
+                                                                                            look(window)
+                                                                                        Catch ex As Exception
+                                                                                            failure = ex
+                                                                                        End Try
+                                                                                        If Not window.IsDisposed Then window.Close()
+                                                                                    End Sub))
                        Call New Global.AutoCase.My.MyApplication().Run(New String() {})
                    End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
 End Module

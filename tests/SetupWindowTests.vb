@@ -1,6 +1,7 @@
 Public Class SetupWindowTests
 
     <Fact> Public Sub StartShowsTheSetupWindow()
+        NewMachine(Nothing)
         Program.Start(Sub(window)
                           Assert.Same(window, Application.OpenForms("Instlfrm"))
                           Assert.True(window.Visible)
@@ -9,12 +10,12 @@ Public Class SetupWindowTests
                           Assert.Equal(14, window.cmbVersion.Items.Count)
                           Assert.Equal("Setup has determined the following settings on your computer.", window.lblSetup.Text)
                           Assert.True(window.Timer1.Enabled)
-                          window.Close()
                       End Sub)
     End Sub
 
     <Fact> Public Sub ExitClosesTheWindowAndEndsTheProgram()
         Dim shown As Instlfrm = Nothing
+        NewMachine(Nothing)
         Program.Start(Sub(window)
                           shown = window
                           window.cmdExit.PerformClick()
