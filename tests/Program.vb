@@ -10,12 +10,14 @@ Friend Module Program
     Public MessageBoxes As Integer
 
     ' The working folder stands in for drive C; Mono's registry store below it is read by
-    ' Microsoft.Win32.Registry and by the advapi32 stand-in alike.
+    ' Microsoft.Win32.Registry and by the advapi32 stand-in alike, and the desktop is there too.
     Private ReadOnly Root As String = IO.Path.Combine(IO.Path.GetTempPath(), "AutoCaseTests")
     Private ReadOnly LocalMachine As String = IO.Path.Combine(Root, "registry", "LocalMachine")
+    Public ReadOnly Desktop As String = IO.Path.Combine(Root, "Desktop")
 
     Sub New()
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", IO.Path.Combine(Root, "registry"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", IO.Path.Combine(Root, "config"))
     End Sub
 
     ''' <summary>A new machine, with AutoCAD's version key named with its real case where given.</summary>
@@ -24,6 +26,8 @@ Friend Module Program
         If IO.Directory.Exists(Root) Then IO.Directory.Delete(Root, True)
         IO.Directory.CreateDirectory(Root)
         IO.Directory.SetCurrentDirectory(Root)
+        IO.Directory.CreateDirectory(Desktop)
+        IO.File.WriteAllText(NewFile("config", "user-dirs.dirs"), "XDG_DESKTOP_DIR=""" & Desktop & """")
         If version IsNot Nothing Then IO.Directory.CreateDirectory(IO.Path.Combine(LocalMachine, "software", "autodesk", "autocad", version))
     End Sub
 
@@ -34,9 +38,14 @@ Friend Module Program
         IO.File.WriteAllText(IO.Path.Combine(key, "values.xml"), "<values><value name="""" type=""string"">" & Security.SecurityElement.Escape(executable) & "</value></values>")
     End Sub
 
+    ''' <summary>A path below the machine's working folder.</summary>
+    Public Function MachinePath(ByVal ParamArray path() As String) As String
+        Return IO.Path.Combine(Root, IO.Path.Combine(path))
+    End Function
+
     ''' <summary>Makes a file below the machine's working folder and returns its full path.</summary>
     Public Function NewFile(ByVal ParamArray path() As String) As String
-        Dim file As String = IO.Path.Combine(Root, IO.Path.Combine(path))
+        Dim file As String = MachinePath(path)
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
         IO.File.WriteAllText(file, "")
         Return file
@@ -71,7 +80,8 @@ Friend Module Program
     End Sub
 
     ''' <summary>
-    ''' Starts the program as its start does, hands the shown window to look, then closes it.
+    ''' Starts the program as its start does, hands the shown window to look, then closes it and
+    ''' every form that it left open.
     ''' </summary>
     Public Sub Start(ByVal look As Action(Of Instlfrm))
         Dim failure As Exception = Nothing
@@ -86,6 +96,9 @@ Friend Module Program
                                                                                         If Not window.IsDisposed Then window.Close()
                                                                                     End Sub))
                        Call New Global.AutoCase.My.MyApplication().Run(New String() {})
+                       For Each left As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                           left.Dispose()
+                       Next
                    End Sub)
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
