@@ -63,7 +63,8 @@ Friend Class Instlfrm
             Return True
 
         Catch ex As Exception
-            ' Any failure is reported as False instead of being raised.
+            ' Any failure is shown, then reported as False instead of being raised.
+            MessageBox.Show(ex.Message)
             Return False
         End Try
     End Function

@@ -52,6 +52,7 @@ Module MainPgm
 		Try
 			regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Autodesk\\Autocad", False)
 			Version = regKey.GetSubKeyNames()(0)
+			regKey.Close()
 
 			Select Case Version
 				Case "13.04.00"
