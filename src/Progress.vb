@@ -5,11 +5,13 @@ Friend Class Progress
 
 
 	''' <summary>
-	''' The same handler serves both the CANCEL and OK captions. It only closes the window.
+	''' The same handler serves both the CANCEL and OK captions. It closes this window and the
+	''' hidden setup window, which ends the program.
 	''' </summary>
 	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
 		Try
 			Me.Close()
+			Instlfrm.Close()
 		Catch ex As Exception
 			MessageBox.Show(ex.Message)
 			Err.Clear()

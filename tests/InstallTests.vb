@@ -24,6 +24,7 @@ Public Class InstallTests
                           Assert.StartsWith("Installation has completed successfully.", progress.Copylbl.Text)
                           progress.cmdOK.PerformClick()
                           Assert.True(progress.IsDisposed)
+                          Assert.True(window.IsDisposed)
                       End Sub)
         Assert.Equal(0, MessageBoxes)
         Assert.True(IO.Directory.Exists(IO.Path.Combine(installDir, "CABDATA")))
