@@ -24,7 +24,7 @@ Friend Class Progress
 				' Centers the form on the primary screen, using integer halving. For example, a
 				' 1024-pixel screen and a 370-pixel form give X = 327. Width and height are
 				' ignored.
-				Me.SetBounds(CInt(TwipsToPixelsX((PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) - PixelsToTwipsX(Me.Width)) \ 2)), CInt(TwipsToPixelsY((PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - PixelsToTwipsY(Me.Height)) \ 2)), 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
+				Me.SetBounds(TwipsToPixelsX((PixelsToTwipsX(Screen.PrimaryScreen.Bounds.Width) - PixelsToTwipsX(Me.Width)) \ 2), TwipsToPixelsY((PixelsToTwipsY(Screen.PrimaryScreen.Bounds.Height) - PixelsToTwipsY(Me.Height)) \ 2), 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
 			End If
 		Catch ex As Exception
 			MessageBox.Show(ex.Message)
