@@ -26,7 +26,7 @@ Module MainPgm
 	Public Const KEY_QUERY_VALUE As Short = &H1s
 	Public Const KEY_ENUMERATE_SUB_KEYS As Short = &H8s
 	Public Const KEY_NOTIFY As Short = &H10s
-	Public Const KEY_READ As Boolean = KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY Or STANDARD_RIGHTS_READ
+	Public Const KEY_READ As Integer = KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY Or STANDARD_RIGHTS_READ
 	Public Const KEY_ALL_ACCESS As Short = &H3Fs
 	
 	Public Const ACADPath As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\acad.exe"
